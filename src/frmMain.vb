@@ -7,7 +7,7 @@ Imports System.Net.Security
 
 Public Class frmMain
 
-    Const SRV_MGR As String = "https://services.vendor-cloud.example/"
+    ReadOnly SRV_MGR As String = If(Environment.GetEnvironmentVariable("SRV_MGR"), "https://services.vendor-cloud.example/")
 
     ' Web *************************************************************************************
     Enum eMethod
