@@ -49,7 +49,9 @@ Public Class frmMain
             If vstrData.Length > 0 Then
                 Dim byData() As Byte = Encoding.UTF8.GetBytes(vstrData)
                 objReq.ContentLength = byData.Length
-                objReq.GetRequestStream.Write(byData, 0, byData.Length)
+                Using objStream As Stream = objReq.GetRequestStream
+                    objStream.Write(byData, 0, byData.Length)
+                End Using
             End If
             objRis = objReq.GetResponse()
             rstrResp = New StreamReader(objRis.GetResponseStream()).ReadToEnd()
@@ -69,6 +71,7 @@ Public Class frmMain
 
                     strErr &= vbCr & DirectCast(wex.Response, HttpWebResponse).StatusDescription
                 End If
+                wex.Response.Close()
             End If
             ' Status 0 marks a failure with no HTTP status. The result is ignored because blnOK is
             ' still True here.
@@ -132,8 +135,8 @@ Public Class frmMain
             Exit Sub
         End If
         Try
-            Dim data As String = "{" & Chr(34) & "user" & Chr(34) & ":" & Chr(34) & strLogin & Chr(34) &
-                    "," & Chr(34) & "password" & Chr(34) & ":" & Chr(34) & strPw & Chr(34) & "}"
+            Dim data As String = "{" & Chr(34) & "user" & Chr(34) & ":" & JsonConvert.ToString(strLogin) &
+                    "," & Chr(34) & "password" & Chr(34) & ":" & JsonConvert.ToString(strPw) & "}"
             Dim strAnswer As String = ""
 
             If Not CloudWebReq(eMethod.Web_Post, SRV_MGR & "user",
@@ -165,15 +168,17 @@ Public Class frmMain
         objReq.Credentials = CredentialCache.DefaultCredentials
         objReq.UseDefaultCredentials = True
 
-        If vstrData.Length > 0 Then
-            Dim byData() As Byte = Encoding.UTF8.GetBytes(vstrData)
-            ' Without data the request stays a GET.
-            objReq.Method = "POST"
-            objReq.ContentLength = byData.Length
-            objReq.GetRequestStream.Write(byData, 0, byData.Length)
-        End If
-
         Try
+            If vstrData.Length > 0 Then
+                Dim byData() As Byte = Encoding.UTF8.GetBytes(vstrData)
+                ' Without data the request stays a GET.
+                objReq.Method = "POST"
+                objReq.ContentLength = byData.Length
+                Using objStream As Stream = objReq.GetRequestStream
+                    objStream.Write(byData, 0, byData.Length)
+                End Using
+            End If
+
             Dim objRis As HttpWebResponse = DirectCast(objReq.GetResponse(), HttpWebResponse)
 
             txtMsg.Text = "RISPOSTA:" & vbCrLf &
@@ -189,6 +194,7 @@ Public Class frmMain
                 If TypeOf wex.Response Is HttpWebResponse Then
                     strErr &= vbCr & DirectCast(wex.Response, HttpWebResponse).StatusDescription
                 End If
+                wex.Response.Close()
             End If
 
             txtMsg.Text = "WEXC_:" & vbCrLf & strErr
@@ -200,8 +206,8 @@ Public Class frmMain
     End Sub
 
     Private Sub cmdOK2_Click(sender As Object, e As EventArgs) Handles cmdOK2.Click
-        Dim data As String = "{" & Chr(34) & "user" & Chr(34) & ":" & Chr(34) & txtLogin.Text.Trim & Chr(34) &
-                "," & Chr(34) & "password" & Chr(34) & ":" & Chr(34) & txtPw.Text.Trim & Chr(34) & "}"
+        Dim data As String = "{" & Chr(34) & "user" & Chr(34) & ":" & JsonConvert.ToString(txtLogin.Text.Trim) &
+                "," & Chr(34) & "password" & Chr(34) & ":" & JsonConvert.ToString(txtPw.Text.Trim) & "}"
 
         Cursor.Current = Cursors.WaitCursor
         txtMsg.Text = "Wait ..."

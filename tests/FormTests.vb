@@ -71,12 +71,19 @@ Public Class FormTests
         Assert.StartsWith(strError, strMsg)
         Assert.Contains("401", strMsg)
         Assert.Contains("unknown user or wrong password", strMsg)
+
+        ' A quote and a backslash in the password reach the service as typed.
+        strMsg = Click(strService, strButton, "luca", "pa""ss\1")
+        Assert.StartsWith("RISPOSTA:", strMsg)
+        Assert.Contains("""user"":""luca""", strMsg)
     End Sub
 
-    <Fact>
-    Public Sub Test1ShowsErrorWhenServiceIsUnreachable()
-        Dim strMsg As String = Click("http://127.0.0.1:" & FreePort() & "/", "cmdOK", "mario", "rossi123")
+    <Theory>
+    <InlineData("cmdOK", "Service Error - WEXC_POST")>
+    <InlineData("cmdOK2", "WEXC_:")>
+    Public Sub ButtonShowsErrorWhenServiceIsUnreachable(strButton As String, strError As String)
+        Dim strMsg As String = Click("http://127.0.0.1:" & FreePort() & "/", strButton, "mario", "rossi123")
         Assert.DoesNotContain("RISPOSTA:", strMsg)
-        Assert.StartsWith("Service Error - WEXC_POST", strMsg)
+        Assert.StartsWith(strError, strMsg)
     End Sub
 End Class
